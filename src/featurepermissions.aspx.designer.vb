@@ -1,4 +1,4 @@
-Partial Class admin_featureaccess_featurepermissions
+Partial Public Class admin_featureaccess_featurepermissions
 
     '''<summary>
     '''litHead control.

@@ -9,27 +9,11 @@ Namespace ASP
     <System.Runtime.CompilerServices.CompilerGlobalScope()>
     Public Class admin_featureaccess_featurepermissions_aspx
         Inherits Global.admin_featureaccess_featurepermissions
+        Implements System.Web.SessionState.IRequiresSessionState
 
         Private Shared __initialized As Boolean
         Private Shared __stringResource As Object
         Private Shared __fileDependencies As Object
-
-        Protected Head1 As HtmlHead
-        Protected litHead As Literal
-        Protected WithEvents Image2 As Image
-        Protected WithEvents Label9 As Label
-        Protected WithEvents SearchTextBox As TextBox
-        Protected WithEvents SearchButton As ImageButton
-        Protected WithEvents SearchForRadioButton As RadioButtonList
-        Protected WithEvents VertSpacingImage1 As Image
-        Protected WithEvents ViewDetailsButton As ImageButton
-        Protected WithEvents StatusLabel As Label
-        Protected WithEvents SaveButton As LinkButton
-        Protected WithEvents CancelButton As LinkButton
-        Protected WithEvents NormalProcessing As HtmlGenericControl
-        Protected WithEvents loadingImage1 As Image
-        Protected WithEvents loadingImage2 As Image
-        Protected WithEvents form1 As HtmlForm
 
         <DebuggerNonUserCode()>
         Public Sub New()

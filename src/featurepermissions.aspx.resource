@@ -1,0 +1,17 @@
+                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                     
+	    <script language="javascript">
+
+	        var listBox1;
+	        var listBox2;
+
+	        var imgGrant;
+	        var imgGrant_over;
+	        var imgRevoke;
+	        var imgRevoke_over;
+
+	        function pageLoad() {
+           listBox1 = $find("");
+	        }
+
+	    </script>
+                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                                           
