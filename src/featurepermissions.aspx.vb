@@ -315,7 +315,7 @@ Partial Class admin_featureaccess_featurepermissions
                     ' Only groups with SiteID "0" are listed.
                     If dr("SiteID") = "0" Then
                         rowsExist = True
-                        Dim rcbItem As New RadListBoxItem(dr("SecurityGroupName").ToString)
+                        Dim rcbItem As New RadListBoxItem(dr("SecurityGroupName").ToString, dr("SecurityGroupID").ToString)
                         If dr("ADSecurityGroup").ToString = "True" Then
                             rcbItem.ImageUrl = "~/images/securitygroups_12x12.png"
                             rcbItem.ToolTip = "Active Directory Security Group"
