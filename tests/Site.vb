@@ -5,7 +5,6 @@ Imports System.Net.Http.Headers
 Imports System.Net.Sockets
 Imports System.Text
 Imports System.Text.RegularExpressions
-Imports System.Web
 Imports Mono.Data.Sqlite
 Imports Xunit
 
@@ -22,6 +21,8 @@ Public Class Site
 
     Public Sub New()
         Me.New(False)
+        ' The data layer's connection string (App.config) reads this site's database.
+        AppDomain.CurrentDomain.SetData("DataDirectory", Path.Combine(Folder, "App_Data"))
     End Sub
 
     Friend Sub New(passiveNode As Boolean)
@@ -37,7 +38,6 @@ Public Class Site
         Copy(Path.Combine(source, "PrecompiledApp.config"), "PrecompiledApp.config")
         File.WriteAllText(Path.Combine(Folder, "web.config"),
                           File.ReadAllText(Path.Combine(source, "web.config")).Replace("""PassiveNode"" value=""False""", """PassiveNode"" value=""" & passiveNode.ToString() & """"))
-        AppDomain.CurrentDomain.SetData("DataDirectory", Path.Combine(Folder, "App_Data"))
 
         Dim listener As New TcpListener(IPAddress.Loopback, 0)
         listener.Start()
@@ -130,9 +130,9 @@ Public Class Browser
     Public Function Post(ParamArray fields() As String) As HttpStatusCode
         Dim form As New Dictionary(Of String, String)
         For Each field As Match In Regex.Matches(Html, "<input type=""hidden"" name=""([^""]+)"" id=""[^""]+"" value=""([^""]*)""")
-            form(field.Groups(1).Value) = HttpUtility.HtmlDecode(field.Groups(2).Value)
+            form(field.Groups(1).Value) = WebUtility.HtmlDecode(field.Groups(2).Value)
         Next
-        form("SearchTextBox") = HttpUtility.HtmlDecode(Regex.Match(Html, "value=""([^""]*)"" maxlength=""50"" name=""SearchTextBox""").Groups(1).Value)
+        form("SearchTextBox") = WebUtility.HtmlDecode(Regex.Match(Html, "value=""([^""]*)"" maxlength=""50"" name=""SearchTextBox""").Groups(1).Value)
         form("SearchForRadioButton") = Regex.Match(Html, "name=""SearchForRadioButton"" value=""([^""]+)"" checked").Groups(1).Value
         Dim given As List(Of KeyValuePair(Of String, String)) = fields.Select(
             Function(field) New KeyValuePair(Of String, String)(field.Split("="c)(0), field.Substring(field.IndexOf("="c) + 1))).ToList()
@@ -156,7 +156,7 @@ Public Class Browser
     Public Function Options(listBox As String) As List(Of KeyValuePair(Of String, String))
         Dim list As String = Regex.Match(Html, "<select name=""" & listBox & """.*?</select>", RegexOptions.Singleline).Value
         Return Regex.Matches(list, "(<option [^>]*>)\s*(.*?)\s*</option>", RegexOptions.Singleline).Cast(Of Match).
-            Select(Function(m) New KeyValuePair(Of String, String)(HttpUtility.HtmlDecode(m.Groups(2).Value), m.Groups(1).Value)).ToList()
+            Select(Function(m) New KeyValuePair(Of String, String)(WebUtility.HtmlDecode(m.Groups(2).Value), m.Groups(1).Value)).ToList()
     End Function
 
     Public Function Texts(listBox As String) As List(Of String)
