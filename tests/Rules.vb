@@ -8,7 +8,6 @@ Imports Xunit
 <Collection("Site")>
 Public Class Rules
 
-    Private Const Everyone As String = "* All Users and Security Groups"
     Private ReadOnly site As Site
 
     Public Sub New(site As Site)

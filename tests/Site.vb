@@ -102,6 +102,13 @@ Public Class SiteCollection
 End Class
 
 ''' <summary>
+''' The text of the page's everyone entry, in both list boxes.
+''' </summary>
+Public Module PageTexts
+    Public Const Everyone As String = "* All Users and Security Groups"
+End Module
+
+''' <summary>
 ''' Signs in through the host's basic sign-in and uses the page as a browser does.
 ''' </summary>
 Public Class Browser

@@ -12,7 +12,7 @@ Namespace Passwordstate
 
         Function Query(sql As String, ParamArray values() As Object) As DataTable
             Dim table As New DataTable
-            Using connection As New SqliteConnection(ConfigurationManager.ConnectionStrings("Storage").ConnectionString),
+            Using connection As SqliteConnection = Connect(),
                   adapter As New SqliteDataAdapter(Prepare(connection, sql, values))
                 adapter.Fill(table)
             End Using
@@ -20,11 +20,15 @@ Namespace Passwordstate
         End Function
 
         Sub Execute(sql As String, ParamArray values() As Object)
-            Using connection As New SqliteConnection(ConfigurationManager.ConnectionStrings("Storage").ConnectionString)
+            Using connection As SqliteConnection = Connect()
                 connection.Open()
                 Prepare(connection, sql, values).ExecuteNonQuery()
             End Using
         End Sub
+
+        Private Function Connect() As SqliteConnection
+            Return New SqliteConnection(ConfigurationManager.ConnectionStrings("Storage").ConnectionString)
+        End Function
 
         Private Function Prepare(connection As SqliteConnection, sql As String, values() As Object) As SqliteCommand
             Dim command As SqliteCommand = connection.CreateCommand()
