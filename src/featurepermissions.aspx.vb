@@ -8,25 +8,28 @@ Partial Class admin_featureaccess_featurepermissions
 
     Protected Sub Page_Load(sender As Object, e As System.EventArgs) Handles Me.Load
 
-        ' All loading and the role check run only on the first request. Later postbacks rely on
-        ' the list boxes keeping their items, including the hidden snapshot, until Save.
+        ' The session and role checks run on every request, postbacks included, since Save writes
+        ' for the feature in the query string. All loading runs only on the first request. Later
+        ' postbacks rely on the list boxes keeping their items, including the hidden snapshot,
+        ' until Save.
+        Common.QuerySessionStatus(Page.Request.Url.AbsolutePath)
+
+        ' The self destruct feature needs the system-settings role, while every other feature
+        ' needs the menu-access role. The True argument ends the response, so nothing below
+        ' runs for a user lacking the role.
+        If Request.QueryString("feature") = "Send Self Destruct Message Permissions" Then
+            If SecurityAdmin.QueryIfSecurityAdminRole("PS System Settings") = False Then
+                Response.Redirect("/error/nonsecurityadmin.aspx", True)
+            End If
+        Else
+            If SecurityAdmin.QueryIfSecurityAdminRole("PS Menu Access") = False Then
+                Response.Redirect("/error/nonsecurityadmin.aspx", True)
+            End If
+        End If
+
         If Page.IsPostBack = False Then
 
-            Common.QuerySessionStatus(Page.Request.Url.AbsolutePath)
             litHead.Text = System.Environment.NewLine & Common.ReturnCSSStyling()
-
-            ' The self destruct feature needs the system-settings role, while every other feature
-            ' needs the menu-access role. The True argument ends the response, so nothing below
-            ' runs for a user lacking the role.
-            If Request.QueryString("feature") = "Send Self Destruct Message Permissions" Then
-                If SecurityAdmin.QueryIfSecurityAdminRole("PS System Settings") = False Then
-                    Response.Redirect("/error/nonsecurityadmin.aspx", True)
-                End If
-            Else
-                If SecurityAdmin.QueryIfSecurityAdminRole("PS Menu Access") = False Then
-                    Response.Redirect("/error/nonsecurityadmin.aspx", True)
-                End If
-            End If
 
             QueryFeaturePermissions()
             QuerySites()

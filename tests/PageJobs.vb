@@ -47,6 +47,14 @@ Public Class PageJobs
         Assert.Equal(HttpStatusCode.Found, clerk.Open(SelfDestruct))
         Assert.Equal("/error/nonsecurityadmin.aspx", clerk.Location)
 
+        ' A postback is checked too: Save posted to the self destruct feature writes nothing.
+        clerk.Open("API Permissions")
+        clerk.Grant(Everyone)
+        clerk.url = clerk.url.Replace("API%20Permissions", Uri.EscapeDataString(SelfDestruct))
+        Assert.Equal(HttpStatusCode.Found, clerk.Post("__EVENTTARGET=SaveButton"))
+        Assert.Equal("/error/nonsecurityadmin.aspx", clerk.Location)
+        Assert.Empty(site.Grants(SelfDestruct))
+
         site.Execute("INSERT INTO SecurityAdminRoles VALUES ('clerk', 'PS System Settings')")
         Assert.Equal(HttpStatusCode.OK, clerk.Open(SelfDestruct))
     End Sub

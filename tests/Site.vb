@@ -115,7 +115,7 @@ Public Class Browser
 
     Private ReadOnly site As Site
     Private ReadOnly client As HttpClient
-    Private url As String
+    Public url As String
     Public Html As String
     Public Location As String
 
