@@ -104,8 +104,6 @@ Partial Class admin_featureaccess_featurepermissions
     ''' </summary>
     Public Sub QueryFeaturePermissions()
 
-        Dim strUserSecurityGroup As String = ""
-        Dim strUserSecurityGroupName As String = ""
         Dim dt As New DataTable
         Dim rowsExist As Boolean = False
 
@@ -223,7 +221,6 @@ Partial Class admin_featureaccess_featurepermissions
     ''' </summary>
     Public Sub QueryUserAccounts(ByVal strSearchResultsListBox As String)
 
-        Dim strUserSecurityGroup As String = ""
         Dim dt As New DataTable
         Dim rowsExist As Boolean = False
         Dim strName As String = ""
@@ -285,7 +282,6 @@ Partial Class admin_featureaccess_featurepermissions
     ''' </summary>
     Public Sub QuerySecurityGroups()
 
-        Dim strUserSecurityGroup As String = ""
         Dim rowsExist As Boolean = False
         Dim strSecurityGroupName As String = ""
 
