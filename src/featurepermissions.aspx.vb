@@ -269,7 +269,7 @@ Partial Class admin_featureaccess_featurepermissions
             ' Set only when no account passed the site filter, which includes the case where the
             ' search returned rows that were all skipped.
             If rowsExist = False Then
-                StatusLabel.Text = "Status: No " & "user details" & " found"
+                StatusLabel.Text = "Status: No user details found"
             End If
 
         End If
@@ -335,7 +335,7 @@ Partial Class admin_featureaccess_featurepermissions
             dt.Dispose()
 
             If rowsExist = False Then
-                StatusLabel.Text = "Status: No " & "Security Group" & " found"
+                StatusLabel.Text = "Status: No Security Group found"
             End If
 
         End If
