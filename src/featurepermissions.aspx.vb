@@ -690,13 +690,13 @@ Partial Class admin_featureaccess_featurepermissions
     ''' Linear scan comparing Value as a string. It returns False for an empty list and keeps
     ''' scanning after a match.
     ''' </summary>
-    Protected Function ListBoxContains(ByVal myRadListBox As Telerik.Web.UI.RadListBox, ByVal intValue As String) As Boolean
+    Protected Function ListBoxContains(ByVal myRadListBox As Telerik.Web.UI.RadListBox, ByVal strValue As String) As Boolean
 
         Dim boolContains As Boolean = False
         Dim intCounter As Integer = 0
 
         For intCounter = 0 To myRadListBox.Items.Count - 1
-            If myRadListBox.Items(intCounter).Value = intValue Then
+            If myRadListBox.Items(intCounter).Value = strValue Then
                 boolContains = True
             End If
         Next
