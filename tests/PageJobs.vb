@@ -50,7 +50,7 @@ Public Class PageJobs
         ' A postback is checked too: Save posted to the self destruct feature writes nothing.
         clerk.Open("API Permissions")
         clerk.Grant(Everyone)
-        clerk.url = clerk.url.Replace("API%20Permissions", Uri.EscapeDataString(SelfDestruct))
+        clerk.Url = clerk.Url.Replace("API%20Permissions", Uri.EscapeDataString(SelfDestruct))
         Assert.Equal(HttpStatusCode.Found, clerk.Post("__EVENTTARGET=SaveButton"))
         Assert.Equal("/error/nonsecurityadmin.aspx", clerk.Location)
         Assert.Empty(site.Grants(SelfDestruct))

@@ -115,7 +115,7 @@ Public Class Browser
 
     Private ReadOnly site As Site
     Private ReadOnly client As HttpClient
-    Public url As String
+    Public Url As String
     Public Html As String
     Public Location As String
 
@@ -126,8 +126,8 @@ Public Class Browser
     End Sub
 
     Public Function Open(feature As String) As HttpStatusCode
-        url = site.Address & "/admin/featureaccess/featurepermissions.aspx?Feature=" & Uri.EscapeDataString(feature)
-        Return Send(client.GetAsync(url).Result)
+        Url = site.Address & "/admin/featureaccess/featurepermissions.aspx?Feature=" & Uri.EscapeDataString(feature)
+        Return Send(client.GetAsync(Url).Result)
     End Function
 
     ''' <summary>
@@ -144,7 +144,7 @@ Public Class Browser
         Dim given As List(Of KeyValuePair(Of String, String)) = fields.Select(
             Function(field) New KeyValuePair(Of String, String)(field.Split("="c)(0), field.Substring(field.IndexOf("="c) + 1))).ToList()
         Dim posted = form.Where(Function(field) Not given.Any(Function(g) g.Key = field.Key)).Concat(given)
-        Return Send(client.PostAsync(url, New FormUrlEncodedContent(posted)).Result)
+        Return Send(client.PostAsync(Url, New FormUrlEncodedContent(posted)).Result)
     End Function
 
     Public Function Search(text As String) As HttpStatusCode
